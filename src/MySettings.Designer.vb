@@ -1,3 +1,4 @@
+Namespace My
 <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("Microsoft.VisualStudio.Editors.SettingsDesigner.SettingsSingleFileGenerator", "16.7.0.0"), _
  Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)> _
 Partial Friend NotInheritable Class MySettings
@@ -349,3 +350,4 @@ Partial Friend NotInheritable Class MySettings
         End Set
     End Property
 End Class
+End Namespace
