@@ -61,34 +61,36 @@ Class MainWindow
             Topmost = True
         End If
 
+        ' One reading of the clock, so hour and minute always come from the same instant.
+        Dim jetzt As Date = My.Computer.Clock.LocalTime
         ' Pads hour and minute to two digits. For example, 7:05 is shown as "07:05" and 14:30 as
         ' "14:30".
-        If My.Computer.Clock.LocalTime.Hour < 10 Then
-            If My.Computer.Clock.LocalTime.Minute < 10 Then
-                lbl_clock.Content = ("0" & My.Computer.Clock.LocalTime.Hour & ":" & "0" & My.Computer.Clock.LocalTime.Minute)
+        If jetzt.Hour < 10 Then
+            If jetzt.Minute < 10 Then
+                lbl_clock.Content = ("0" & jetzt.Hour & ":" & "0" & jetzt.Minute)
             Else
-                lbl_clock.Content = ("0" & My.Computer.Clock.LocalTime.Hour & ":" & My.Computer.Clock.LocalTime.Minute)
+                lbl_clock.Content = ("0" & jetzt.Hour & ":" & jetzt.Minute)
             End If
         Else
-            If My.Computer.Clock.LocalTime.Minute < 10 Then
-                lbl_clock.Content = (My.Computer.Clock.LocalTime.Hour & ":" & "0" & My.Computer.Clock.LocalTime.Minute)
+            If jetzt.Minute < 10 Then
+                lbl_clock.Content = (jetzt.Hour & ":" & "0" & jetzt.Minute)
             Else
-                lbl_clock.Content = (My.Computer.Clock.LocalTime.Hour & ":" & My.Computer.Clock.LocalTime.Minute)
+                lbl_clock.Content = (jetzt.Hour & ":" & jetzt.Minute)
             End If
         End If
 
         ' This holds for the whole minute 22:00, not once. Every tick in that minute clears number
         ' again, so digits typed during it are wiped until 22:01.
-        If My.Computer.Clock.LocalTime.Hour = 22 = True Then
-            If My.Computer.Clock.LocalTime.Minute = 0 Then
+        If jetzt.Hour = 22 = True Then
+            If jetzt.Minute = 0 Then
                 number = ""
                 anzeige = 2
             End If
         End If
         ' Like the 22:00 switch, this forces the clock on every tick throughout 8:00, so keypad
         ' input cannot leave clock mode during that minute.
-        If My.Computer.Clock.LocalTime.Hour = 8 = True Then
-            If My.Computer.Clock.LocalTime.Minute = 0 Then
+        If jetzt.Hour = 8 = True Then
+            If jetzt.Minute = 0 Then
                 anzeige = 0
             End If
         End If

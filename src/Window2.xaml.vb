@@ -28,31 +28,33 @@ Class Window2
         lbl_number.FontSize = My.Settings.lbl_number_fontsize
 
 
+        ' One reading of the clock, so hour and minute always come from the same instant.
+        Dim jetzt As Date = My.Computer.Clock.LocalTime
         ' Pads hour and minute to two digits, so 7:05 shows as "07:05" and 14:30 as "14:30".
-        If My.Computer.Clock.LocalTime.Hour < 10 Then
-            If My.Computer.Clock.LocalTime.Minute < 10 Then
-                lbl_clock.Content() = "0" & My.Computer.Clock.LocalTime.Hour & ":0" & My.Computer.Clock.LocalTime.Minute
+        If jetzt.Hour < 10 Then
+            If jetzt.Minute < 10 Then
+                lbl_clock.Content() = "0" & jetzt.Hour & ":0" & jetzt.Minute
             Else
-                lbl_clock.Content() = "0" & My.Computer.Clock.LocalTime.Hour & ":" & My.Computer.Clock.LocalTime.Minute
+                lbl_clock.Content() = "0" & jetzt.Hour & ":" & jetzt.Minute
             End If
         Else
-            If My.Computer.Clock.LocalTime.Minute < 10 Then
-                lbl_clock.Content() = "" & My.Computer.Clock.LocalTime.Hour & ":0" & My.Computer.Clock.LocalTime.Minute
+            If jetzt.Minute < 10 Then
+                lbl_clock.Content() = "" & jetzt.Hour & ":0" & jetzt.Minute
             Else
-                lbl_clock.Content() = "" & My.Computer.Clock.LocalTime.Hour & ":" & My.Computer.Clock.LocalTime.Minute
+                lbl_clock.Content() = "" & jetzt.Hour & ":" & jetzt.Minute
             End If
         End If
 
         ' Because the timer fires many times per second, this matches for the whole minute 22:00.
         ' Outside 8:00 and 22:00, anzeige keeps whatever value it already had.
-        If My.Computer.Clock.LocalTime.Hour = 22 Then
-            If My.Computer.Clock.LocalTime.Minute = 0 Then
+        If jetzt.Hour = 22 Then
+            If jetzt.Minute = 0 Then
                 anzeige = 2
             End If
         End If
 
-        If My.Computer.Clock.LocalTime.Hour = 8 Then
-            If My.Computer.Clock.LocalTime.Minute = 0 Then
+        If jetzt.Hour = 8 Then
+            If jetzt.Minute = 0 Then
                 anzeige = 0
             End If
         End If
@@ -69,8 +71,10 @@ Class Window2
 
         lbl_number.Content() = number
 
-        ' The close request is polled, so setting beenden closes this window at the next tick.
+        ' The close request is polled, so setting beenden stops this timer and closes this window
+        ' at the next tick.
         If beenden = True Then
+            DirectCast(sender, DispatcherTimer).Stop()
             Me.Close()
         End If
 

@@ -87,10 +87,14 @@ Namespace My
                     Else
                         s_WindowBeingCreated = New Global.System.Collections.Hashtable
                     End If
-                    ' Marks T as under construction before New T runs, so the check above can see
-                    ' it.
+                    ' Marks T as under construction while New T runs, so the check above can see
+                    ' it, and unmarks it afterwards, so a later read can build a new window.
                     s_WindowBeingCreated.Add(GetType(T), Nothing)
-                    Return New T
+                    Try
+                        Return New T
+                    Finally
+                        s_WindowBeingCreated.Remove(GetType(T))
+                    End Try
                 Else
                     Return instance
                 End If
