@@ -81,7 +81,7 @@ Class MainWindow
 
         ' This holds for the whole minute 22:00, not once. Every tick in that minute clears number
         ' again, so digits typed during it are wiped until 22:01.
-        If jetzt.Hour = 22 = True Then
+        If jetzt.Hour = 22 Then
             If jetzt.Minute = 0 Then
                 number = ""
                 anzeige = 2
@@ -89,7 +89,7 @@ Class MainWindow
         End If
         ' Like the 22:00 switch, this forces the clock on every tick throughout 8:00, so keypad
         ' input cannot leave clock mode during that minute.
-        If jetzt.Hour = 8 = True Then
+        If jetzt.Hour = 8 Then
             If jetzt.Minute = 0 Then
                 anzeige = 0
             End If
