@@ -33,15 +33,15 @@ Class Window2
         ' Pads hour and minute to two digits, so 7:05 shows as "07:05" and 14:30 as "14:30".
         If jetzt.Hour < 10 Then
             If jetzt.Minute < 10 Then
-                lbl_clock.Content() = "0" & jetzt.Hour & ":0" & jetzt.Minute
+                lbl_clock.Content = "0" & jetzt.Hour & ":0" & jetzt.Minute
             Else
-                lbl_clock.Content() = "0" & jetzt.Hour & ":" & jetzt.Minute
+                lbl_clock.Content = "0" & jetzt.Hour & ":" & jetzt.Minute
             End If
         Else
             If jetzt.Minute < 10 Then
-                lbl_clock.Content() = "" & jetzt.Hour & ":0" & jetzt.Minute
+                lbl_clock.Content = jetzt.Hour & ":0" & jetzt.Minute
             Else
-                lbl_clock.Content() = "" & jetzt.Hour & ":" & jetzt.Minute
+                lbl_clock.Content = jetzt.Hour & ":" & jetzt.Minute
             End If
         End If
 
@@ -62,14 +62,14 @@ Class Window2
         ' Any value other than 0 or 2 leaves both labels' visibility unchanged.
         Select Case anzeige
             Case 0
-                lbl_clock.Visibility() = Windows.Visibility.Visible
-                lbl_number.Visibility() = Windows.Visibility.Hidden
+                lbl_clock.Visibility = Visibility.Visible
+                lbl_number.Visibility = Visibility.Hidden
             Case 2
-                lbl_clock.Visibility() = Windows.Visibility.Hidden
-                lbl_number.Visibility() = Windows.Visibility.Visible
+                lbl_clock.Visibility = Visibility.Hidden
+                lbl_number.Visibility = Visibility.Visible
         End Select
 
-        lbl_number.Content() = number
+        lbl_number.Content = number
 
         ' The close request is polled, so setting beenden stops this timer and closes this window
         ' at the next tick.
